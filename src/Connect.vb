@@ -21,7 +21,7 @@ Public Class Connect
     ''' </summary>
     Private windowToolWindow As EnvDTE.Window
     Dim objControl As VSUserControlHostLib.IVSUserControlHostCtl
-    Private cbcShowHTMLHelpAddin As Microsoft.Office.Core.CommandBarControl
+    Private cbcShowHTMLHelpAddin As Microsoft.VisualStudio.CommandBars.CommandBarControl
     Public WithEvents cbcShowHTMLHelpAddinEvents As EnvDTE.CommandBarEvents
     Private cmdShowHTMLHelpAddin As EnvDTE.Command
 
@@ -64,10 +64,10 @@ ErrorHandler:
         ' control instance.
         Dim controlName As Object
         Dim strControlProgramID As String
-        Dim menuBarCmdBar As Microsoft.Office.Core.CommandBar
+        Dim menuBarCmdBar As Microsoft.VisualStudio.CommandBars.CommandBar
         Dim menuBarCmp As Object
 
-        On Error GoTo ErrorHandler
+        Try
 
         ' Define a string variable to hold the CLSID of the user control.
         strControlProgramID = "{1DD350B5-D963-4f23-A891-038CAF417B7D}"
@@ -125,22 +125,22 @@ ErrorHandler:
         ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
 
         'Find View menu
-        menuBarCmdBar = CType(applicationObject.CommandBars("MenuBar"), Microsoft.Office.Core.CommandBar)
+        menuBarCmdBar = CType(applicationObject.CommandBars("MenuBar"), Microsoft.VisualStudio.CommandBars.CommandBar)
         ' Menus are found by their English captions, including the "&" accelerator markers, which
-        ' must match exactly. A failed lookup jumps to ErrorHandler.
-        menuBarCmp = CType(menuBarCmdBar.Controls("&View"), Microsoft.Office.Core.CommandBarControl)
+        ' must match exactly. A failed lookup reaches mdlMain.ErrorHandler.
+        menuBarCmp = CType(menuBarCmdBar.Controls("&View"), Microsoft.VisualStudio.CommandBars.CommandBarControl)
         'Find Other Windows
         menuBarCmdBar = menuBarCmp.CommandBar
         menuBarCmp = menuBarCmdBar.Controls("Oth&er Windows")
 
-        Dim menuBarPopup As Microsoft.Office.Core.CommandBar
+        Dim menuBarPopup As Microsoft.VisualStudio.CommandBars.CommandBar
         menuBarPopup = menuBarCmp.CommandBar
 
         Try
             ' Position 1 puts the entry at the top of Other Windows. Temporary is False, so the
             ' control is kept with the menu. A failure to add is swallowed here.
-            cbcShowHTMLHelpAddin = CType(menuBarPopup.Controls.Add(Microsoft.Office.Core.MsoControlType.msoControlButton, 1, Nothing, 1, False), _
-              Microsoft.Office.Core.CommandBarControl)
+            cbcShowHTMLHelpAddin = CType(menuBarPopup.Controls.Add(Microsoft.VisualStudio.CommandBars.MsoControlType.msoControlButton, 1, Nothing, 1, False), _
+              Microsoft.VisualStudio.CommandBars.CommandBarControl)
         Catch ex As Exception
         End Try
 
@@ -154,8 +154,9 @@ ErrorHandler:
         cbcShowHTMLHelpAddinEvents = applicationObject.Events.CommandBarEvents(cbcShowHTMLHelpAddin)
 
         Exit Sub
-ErrorHandler:
-        mdlMain.ErrorHandler(Err.GetException, True)
+        Catch ex As Exception
+            mdlMain.ErrorHandler(ex, True)
+        End Try
     End Sub
 
 
@@ -165,7 +166,8 @@ ErrorHandler:
         handled = False
         ' handled stays False for any other option or command, so the IDE routes those elsewhere.
         If (executeOption = EnvDTE.vsCommandExecOption.vsCommandExecOptionDoDefault) Then
-            If (cmdName = "HTMLHelp.Connect.HTMLHelp") Then
+            If (cmdName = "HTMLHelp.Connect.ShowHTMLHelp") Then
+                windowToolWindow.Visible = True
                 handled = True
                 Exit Sub
             End If
@@ -179,7 +181,7 @@ ErrorHandler:
     Public Sub QueryStatus(ByVal cmdName As String, ByVal neededText As EnvDTE.vsCommandStatusTextWanted, ByRef statusOption As EnvDTE.vsCommandStatus, ByRef commandText As Object) Implements EnvDTE.IDTCommandTarget.QueryStatus
         On Error GoTo ErrorHandler
         If (neededText = EnvDTE.vsCommandStatusTextWanted.vsCommandStatusTextWantedNone) Then
-            If (cmdName = "HTMLHelp.Connect.HTMLHelp") Then
+            If (cmdName = "HTMLHelp.Connect.ShowHTMLHelp") Then
                 ' The two flags are distinct bits, so adding them gives the same value as Or.
                 statusOption = CType(EnvDTE.vsCommandStatus.vsCommandStatusEnabled + EnvDTE.vsCommandStatus.vsCommandStatusSupported, EnvDTE.vsCommandStatus)
             Else
