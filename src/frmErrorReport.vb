@@ -80,7 +80,7 @@ ErrorHandler:
         CurrentError &= "Application: " & FullProgramName & ControlChars.NewLine
         CurrentError &= "App Version: " & ProgramVersion & ControlChars.NewLine
         CurrentError &= "When Occurred: " & _
-                  Format(Now, "dd mmm yy hh:nn:ss") & ControlChars.NewLine
+                  Format(Now, "dd MMM yy HH:mm:ss") & ControlChars.NewLine
         CurrentError &= "Operating System: " & OS_Version() & ControlChars.NewLine
         CurrentError &= "Logged in as: " & System.Environment.UserName.ToString & ControlChars.NewLine
         CurrentError &= "Logged on to: " & System.Environment.UserDomainName.ToString & ControlChars.NewLine
