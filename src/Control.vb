@@ -413,6 +413,7 @@ Public Class Control
     Private Sub LoadSettings()
         'Loads the settings
         Dim XMLVersion As Integer
+        Dim TextReader As XmlTextReader = Nothing
         Try
 
             'Make sure the solution is loaded, otherwise we exit since there will be no solution settings file
@@ -439,7 +440,6 @@ Public Class Control
             If Me.HTMLHelpSettingsFileExists = False Then Exit Sub
 
             'Get the settings XML data.
-            Dim TextReader As XmlTextReader
             TextReader = New XmlTextReader(Me.HTMLHelpSettingsFilePath)
 
             'Do not resolve external resources referenced by the settings file
@@ -525,6 +525,9 @@ Public Class Control
             RefreshForm()
 
         Catch ex As Exception
+
+            'Close the settings file, which a failed read leaves open
+            If Not TextReader Is Nothing Then TextReader.Close()
 
             'Error message
             ErrorHandler(ex, True)

@@ -17,7 +17,9 @@ Friend Module Modal
                                    answered.Add(box)
                                    Dim message As FieldInfo = box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
                                    seen.Add(If(message Is Nothing, box.Text, CStr(message.GetValue(box))))
-                                   box.DialogResult = If(seen.Count <= answers.Length, answers(seen.Count - 1)(box), DialogResult.Cancel)
+                                   Dim answer As Func(Of Form, DialogResult) = If(seen.Count <= answers.Length, answers(seen.Count - 1), Function(f) DialogResult.Cancel)
+                                   ' Answered later, so that the timer goes on ticking for a box that the answer opens.
+                                   box.BeginInvoke(Sub() box.DialogResult = answer(box))
                                End Sub
         timer.Start()
         Try
@@ -60,6 +62,43 @@ Friend Class Ide
         Return Modal.Run(AddressOf MenuItem(captions).PerformClick)
     End Function
 
+    ''' <summary>Clicks a button of the add-in's toolbar.</summary>
+    Public Function Press(button As ToolBarButton, ParamArray answers() As Func(Of Form, DialogResult)) As List(Of String)
+        Dim onButtonClick As MethodInfo = GetType(ToolBar).GetMethod("OnButtonClick", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Return Modal.Run(Sub() onButtonClick.Invoke(AddIn.HTMLHelpToolbar, {New ToolBarButtonClickEventArgs(button)}), answers)
+    End Function
+
+    Public Sub [Select](fileName As String)
+        For Each item As ListViewItem In AddIn.lvwHelpFiles.Items
+            item.Selected = item.Text = fileName
+        Next
+    End Sub
+
+    Public Function DoubleClick(fileName As String) As List(Of String)
+        [Select](fileName)
+        Dim onDoubleClick As MethodInfo = GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Return Modal.Run(Sub() onDoubleClick.Invoke(AddIn.lvwHelpFiles, {EventArgs.Empty}))
+    End Function
+
+    ''' <summary>The IDE's editor window of a file.</summary>
+    Public Function Editor(filePath As String) As Form
+        Return Host.OwnedForms.Single(Function(f) f.Text = filePath)
+    End Function
+
+    ''' <summary>The files that the add-in lists.</summary>
+    Public ReadOnly Property Listed As String()
+        Get
+            Return AddIn.lvwHelpFiles.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).OrderBy(Function(t) t).ToArray()
+        End Get
+    End Property
+
+    ''' <summary>The toolbar buttons that are enabled, by their tool tips.</summary>
+    Public ReadOnly Property Enabled As String()
+        Get
+            Return AddIn.HTMLHelpToolbar.Buttons.Cast(Of ToolBarButton).Where(Function(b) b.Enabled AndAlso b.Style = ToolBarButtonStyle.PushButton).Select(Function(b) b.ToolTipText).ToArray()
+        End Get
+    End Property
+
     Public ReadOnly Property ToolWindow As Form
         Get
             Return Host.OwnedForms.Single(Function(f) f.Text = "HTML Help")
@@ -76,5 +115,50 @@ Friend Class Ide
     Public Sub Dispose() Implements IDisposable.Dispose
         Modal.Run(AddressOf Host.Close)
         Host.Dispose()
+    End Sub
+End Class
+
+''' <summary>A solution of two projects on disk, with a help project whose folder holds two HTML
+''' files and a text file.</summary>
+Friend Class HelpSolution
+    Implements IDisposable
+
+    Public ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+    Public ReadOnly Sln As String = Path.Combine(Folder, "Demo.sln")
+    Public ReadOnly HelpFolder As String = Path.Combine(Folder, "Help")
+    Public ReadOnly Project As String = Path.Combine(HelpFolder, "Demo.hhp")
+    Public ReadOnly Settings As String = Path.Combine(Folder, "HTML Help Settings.xml")
+
+    Public Sub New()
+        Directory.CreateDirectory(HelpFolder)
+        File.WriteAllText(Sln, "Project(""{F184B08F-C81C-45F6-A57F-5ABD9991F28F}"") = ""DemoApp"", ""DemoApp\DemoApp.vbproj"", ""{6A0C4D2E-1B7F-4C55-9E3A-2F8D7B1C0A11}""" & vbLf &
+                               "EndProject" & vbLf &
+                               "Project(""{F184B08F-C81C-45F6-A57F-5ABD9991F28F}"") = ""Setup"", ""Setup\Setup.vbproj"", ""{6A0C4D2E-1B7F-4C55-9E3A-2F8D7B1C0A12}""" & vbLf &
+                               "EndProject" & vbLf)
+        File.WriteAllText(Path.Combine(HelpFolder, "intro.htm"), "<html><body><h1>Intro</h1></body></html>")
+        File.WriteAllText(Path.Combine(HelpFolder, "topic.html"), "<html><body><p>Topic</p></body></html>")
+        File.WriteAllText(Path.Combine(HelpFolder, "notes.txt"), "not help")
+        File.WriteAllText(Project, "[OPTIONS]" & vbLf & "Compiled file=Demo.chm" & vbLf & "Default topic=intro.htm" & vbLf &
+                                   "Error log file=Demo.log" & vbLf & "Title=Demo Help" & vbLf & vbLf &
+                                   "[FILES]" & vbLf & "intro.htm" & vbLf & "topic.html" & vbLf)
+    End Sub
+
+    ''' <summary>Writes the settings file as the Options dialog leaves it, with these changes.</summary>
+    Public Sub WriteSettings(ParamArray changes() As String)
+        Dim values As New Dictionary(Of String, String) From {
+            {"HTMLHelpWorkshopCompilerPath", Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "hhc.exe")},
+            {"HTMLHelpWorkshopPath", "hhw.exe"}, {"HTMLHELPFilesLocation", HelpFolder}, {"HTMLHelpProjectPath", Project},
+            {"ShowLogFileAfterCompilation", "False"}, {"ShowCompiledHelpFileAfterCompilation", "False"},
+            {"CompileHelpOnProjectBuild", "True"}, {"ProjectToMonitor", "Setup"}, {"CompileonDebugBuild", "False"},
+            {"CompileonReleaseBuild", "True"}, {"EditHTMLFilesWithVisualStudio", "True"}}
+        For Each change As String In changes
+            values(change.Split("="c)(0)) = change.Split("="c)(1)
+        Next
+        File.WriteAllText(Settings, "<HTMLHelp><Settings><Version>1</Version>" &
+                          String.Concat(values.Select(Function(v) "<" & v.Key & ">" & v.Value & "</" & v.Key & ">")) & "</Settings></HTMLHelp>")
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Directory.Delete(Folder, True)
     End Sub
 End Class
