@@ -1,5 +1,6 @@
 ' Test helpers: the Visual Studio stand-in driven as a user drives it, and the modal boxes that a
 ' step opens, answered in order.
+Imports System.Diagnostics
 Imports System.Reflection
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
@@ -160,5 +161,37 @@ Friend Class HelpSolution
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Directory.Delete(Folder, True)
+    End Sub
+End Class
+
+''' <summary>Puts a recording xdg-open first on PATH, to see what the shell was asked to open.</summary>
+Friend Class Desktop
+    Implements IDisposable
+
+    ReadOnly folder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+    ReadOnly record As String = Path.Combine(folder, "opened")
+    ReadOnly oldPath As String = Environment.GetEnvironmentVariable("PATH")
+
+    Public Sub New()
+        Directory.CreateDirectory(folder)
+        File.WriteAllText(Path.Combine(folder, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$1"" >> """ & record & """" & vbLf)
+        Process.Start("chmod", "+x """ & Path.Combine(folder, "xdg-open") & """").WaitForExit()
+        Environment.SetEnvironmentVariable("PATH", folder & ":" & oldPath)
+    End Sub
+
+    ''' <summary>The files opened so far, in order of name, waiting a while for the count expected.</summary>
+    Public Function Opened(expected As Integer) As String()
+        Dim lines() As String = {}
+        For attempt As Integer = 1 To 50
+            If File.Exists(record) Then lines = File.ReadAllLines(record)
+            If lines.Length >= expected Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Return lines.OrderBy(Function(l) l).ToArray()
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Environment.SetEnvironmentVariable("PATH", oldPath)
+        Directory.Delete(folder, True)
     End Sub
 End Class
