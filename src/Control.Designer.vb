@@ -115,6 +115,7 @@ Partial Class Control
         Me.lvwHelpFiles.Size = New System.Drawing.Size(152, 88)
         Me.lvwHelpFiles.TabIndex = 3
         Me.lvwHelpFiles.View = System.Windows.Forms.View.Details
+        Me.lvwHelpFiles.Columns.Add("HTML Files", 200, System.Windows.Forms.HorizontalAlignment.Left)
         '
         'mnuHelpFiles
         '
