@@ -14,9 +14,17 @@ Imports System.IO
 
 Module mdlMain
 
+  ''' <summary>
+  ''' The reports under way. An error raised by a report is reported once more; an error raised by
+  ''' that report is not, so a report that keeps failing does not call itself without end.
+  ''' </summary>
+  Private ReportsUnderWay As Integer
+
   Public Sub ErrorHandler(ByVal RaisedEx As System.Exception, Optional ByVal JumpRepeatedErrors As Boolean = True)
     Dim ErrHandlingEx As Exception
 
+    If ReportsUnderWay > 1 Then Exit Sub
+    ReportsUnderWay += 1
     ' Used in case of error handling errors...
     Try
 
@@ -28,6 +36,8 @@ Module mdlMain
 
     Catch ErrHandlingEx
       ErrorHandler(ErrHandlingEx)
+    Finally
+      ReportsUnderWay -= 1
     End Try
   End Sub
 
