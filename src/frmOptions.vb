@@ -111,12 +111,13 @@ Public Class frmOptions
     End Sub
 
     ''' <summary>
-    ''' Fills the files location from the project path only while the location is empty. Once it is
-    ''' set, later project path changes never overwrite it.
+    ''' Fills the files location from the project path only while the location is empty, once the
+    ''' project path names a file that exists, so a path typed by hand is taken only when complete.
+    ''' Once it is set, later project path changes never overwrite it.
     ''' </summary>
     Private Sub txtHTMLHelpProjectPath_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtHTMLHelpProjectPath.TextChanged
         Try
-            If (txtHTMLHelpFilesLocation.Text = "" And txtHTMLHelpProjectPath.Text <> "") Then txtHTMLHelpFilesLocation.Text = ReturnPathFromFilePath(txtHTMLHelpProjectPath.Text, False)
+            If (txtHTMLHelpFilesLocation.Text = "" And IO.File.Exists(txtHTMLHelpProjectPath.Text)) Then txtHTMLHelpFilesLocation.Text = ReturnPathFromFilePath(txtHTMLHelpProjectPath.Text, False)
         Catch ex As Exception
             ErrorHandler(ex, True)
         End Try

@@ -55,7 +55,8 @@ Public Class ControlTests
                         options.cmdHTMLHelpProjectPath.PerformClick()
                         options.cmdHTMLHelpFilesLocation.PerformClick()
                         options.txtHTMLHelpFilesLocation.Text = ""
-                        options.txtHTMLHelpProjectPath.Text = help.Project
+                        ' Typed by hand, a key at a time.
+                        For Each typed As Char In help.Project : options.txtHTMLHelpProjectPath.Text &= typed : Next
                         options.txtProjectToMonitor.Text = "DemoApp"
                         options.cmdOK.PerformClick()
                         Return DialogResult.OK
