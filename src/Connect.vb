@@ -137,11 +137,14 @@ ErrorHandler:
         menuBarPopup = menuBarCmp.CommandBar
 
         Try
-            ' Position 1 puts the entry at the top of Other Windows. Temporary is False, so the
-            ' control is kept with the menu. A failure to add is swallowed here.
-            cbcShowHTMLHelpAddin = CType(menuBarPopup.Controls.Add(Microsoft.VisualStudio.CommandBars.MsoControlType.msoControlButton, 1, Nothing, 1, False), _
+            ' Position 1 puts the entry at the top of Other Windows. Temporary is True, so the
+            ' control goes with the session and the next load does not find it there twice. A
+            ' failure to add is reported, and the entry and its click are left out.
+            cbcShowHTMLHelpAddin = CType(menuBarPopup.Controls.Add(Microsoft.VisualStudio.CommandBars.MsoControlType.msoControlButton, 1, Nothing, 1, True), _
               Microsoft.VisualStudio.CommandBars.CommandBarControl)
         Catch ex As Exception
+            mdlMain.ErrorHandler(ex, True)
+            Exit Sub
         End Try
 
 
