@@ -564,7 +564,7 @@ Public Class Control
                         'It does so read in the compiled file here. If the compiled file is set to a relative 
                         'path then build the absolute path.
                         Me.CompiledHTMLHelpFileLocation = TextLine.Replace("Compiled file=", "")
-                        If Me.CompiledHTMLHelpFileLocation.IndexOf("\") = -1 Then Me.CompiledHTMLHelpFileLocation = _
+                        If Not Path.IsPathRooted(Me.CompiledHTMLHelpFileLocation) Then Me.CompiledHTMLHelpFileLocation = _
                            ReturnPathFromFilePath(Me.HTMLHelpProjectPath, True) & Me.CompiledHTMLHelpFileLocation
 
                     End If
@@ -575,7 +575,7 @@ Public Class Control
                         'It does so read in the log file here. If the log file is set to a relative 
                         'path then build the absolute path.
                         Me.HTMLHelpProjectLogFile = TextLine.Replace("Error log file=", "")
-                        If Me.HTMLHelpProjectLogFile.IndexOf("\") = -1 Then Me.HTMLHelpProjectLogFile = _
+                        If Not Path.IsPathRooted(Me.HTMLHelpProjectLogFile) Then Me.HTMLHelpProjectLogFile = _
                            ReturnPathFromFilePath(Me.HTMLHelpProjectPath, True) & Me.HTMLHelpProjectLogFile
 
                     End If
@@ -856,8 +856,8 @@ Public Class Control
         'Compile the help file
         Try
 
-            'Compile the help file:
-            Shell("""" & Me.HTMLHelpWorkshopCompilerPath & """" & " " & """" & Me.HTMLHelpProjectPath & """", AppWinStyle.NormalFocus, True, 5000)
+            'Compile the help file, waiting for the compiler to end, so the log and the compiled help file are complete:
+            Shell("""" & Me.HTMLHelpWorkshopCompilerPath & """" & " " & """" & Me.HTMLHelpProjectPath & """", AppWinStyle.NormalFocus, True)
 
             'Task done. Now if we've been asked to display the log file then we do so.
             If ShowLogFileAfterCompilation = True Then
