@@ -132,8 +132,9 @@ ErrorHandler:
                                 Case 0
                                     OS_Version = "Win95"
                                 Case 10
-                                    vSpVer = .Version.Revision
-                                    If vSpVer.ToString = "2222A" Then
+                                    ' The second edition is build 2222, in the low word of the build number.
+                                    vSpVer = .Version.Build And &HFFFF
+                                    If vSpVer = 2222 Then
                                         OS_Version = "Win98 Second Edition"
                                     Else
                                         OS_Version = "Win98"
