@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-'''<summary>The object for implementating an add-in.</summary>
+'''<summary>The object for implementing an add-in.</summary>
 '''<seealso class='IDTExtensibility2' />
 <System.Runtime.InteropServices.ProgId("HTMLHelp.Connect"), System.Runtime.InteropServices.Guid("14DF9B36-A0C2-4ED8-875D-C37D60EFCA7B")> _
 Public Class Connect
@@ -62,31 +62,31 @@ ErrorHandler:
         Dim objUserControl As Control
         ' Left empty here; CreateToolWindow fills it through its ByRef argument with the host
         ' control instance.
-        Dim controlName As Object
-        Dim strControlProgramID As String
+        Dim objHostControl As Object
+        Dim strToolWindowGuid As String
         Dim menuBarCmdBar As Microsoft.VisualStudio.CommandBars.CommandBar
         Dim menuBarCmp As Object
 
         Try
 
-        ' Define a string variable to hold the CLSID of the user control.
-        strControlProgramID = "{1DD350B5-D963-4f23-A891-038CAF417B7D}"
+        ' Define a string variable to hold the GUID of the tool window.
+        strToolWindowGuid = "{1DD350B5-D963-4f23-A891-038CAF417B7D}"
 
         ' Set application and addInInstance object variables.
         applicationObject = CType(application, EnvDTE.DTE)
         addInInstance = CType(addInInst, EnvDTE.AddIn)
 
         ' Create a tool window on which to host the user control.
-        windowToolWindow = CType(applicationObject.Windows.CreateToolWindow(addInInstance, _
+        windowToolWindow = applicationObject.Windows.CreateToolWindow(addInInstance, _
         "VSUserControlHost.VSUserControlHostCtl", "HTML Help", _
-        strControlProgramID, controlName), EnvDTE.Window)
+        strToolWindowGuid, objHostControl)
 
         ' The window is shown on connect; later visibility changes come only from the menu click
         ' toggle.
         windowToolWindow.Visible = True
 
         ' Set an object variable to the user control host instance
-        objControl = CType(controlName, VSUserControlHostLib.IVSUserControlHostCtl)
+        objControl = CType(objHostControl, VSUserControlHostLib.IVSUserControlHostCtl)
 
         ' Get the instance of the Control to set its properties.
         applicationAssembly = System.Reflection.Assembly.GetExecutingAssembly
@@ -105,19 +105,17 @@ ErrorHandler:
         'Create Command Buttons
         ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
 
-        Dim objControls As EnvDTE.Commands
-        Dim objAddInInstance As EnvDTE.AddIn
+        Dim objCommands As EnvDTE.Commands
 
-        objAddInInstance = CType(addInInst, EnvDTE.AddIn)
-        objControls = applicationObject.Commands
+        objCommands = applicationObject.Commands
 
         Try
             ' AddNamedCommand raises an error when the command already exists, for example from an
             ' earlier load. The Catch then fetches the existing one by its full name, which is the
             ' ProgID "HTMLHelp.Connect" plus the short name.
-            cmdShowHTMLHelpAddin = objControls.AddNamedCommand(objAddInInstance, "ShowHTMLHelp", "HTML Help", "Shows the HTML Help Window", True, 59, Nothing, CType(EnvDTE.vsCommandStatus.vsCommandStatusEnabled, Integer) Or CType(EnvDTE.vsCommandStatus.vsCommandStatusSupported, Integer))
+            cmdShowHTMLHelpAddin = objCommands.AddNamedCommand(addInInstance, "ShowHTMLHelp", "HTML Help", "Shows the HTML Help Window", True, 59, Nothing, CType(EnvDTE.vsCommandStatus.vsCommandStatusEnabled, Integer) Or CType(EnvDTE.vsCommandStatus.vsCommandStatusSupported, Integer))
         Catch ex As Exception
-            cmdShowHTMLHelpAddin = objControls.Item("HTMLHelp.Connect.ShowHTMLHelp", -1)
+            cmdShowHTMLHelpAddin = objCommands.Item("HTMLHelp.Connect.ShowHTMLHelp", -1)
         End Try
 
         ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
@@ -128,7 +126,7 @@ ErrorHandler:
         menuBarCmdBar = CType(applicationObject.CommandBars("MenuBar"), Microsoft.VisualStudio.CommandBars.CommandBar)
         ' Menus are found by their English captions, including the "&" accelerator markers, which
         ' must match exactly. A failed lookup reaches mdlMain.ErrorHandler.
-        menuBarCmp = CType(menuBarCmdBar.Controls("&View"), Microsoft.VisualStudio.CommandBars.CommandBarControl)
+        menuBarCmp = menuBarCmdBar.Controls("&View")
         'Find Other Windows
         menuBarCmdBar = menuBarCmp.CommandBar
         menuBarCmp = menuBarCmdBar.Controls("Oth&er Windows")
@@ -140,8 +138,7 @@ ErrorHandler:
             ' Position 1 puts the entry at the top of Other Windows. Temporary is True, so the
             ' control goes with the session and the next load does not find it there twice. A
             ' failure to add is reported, and the entry and its click are left out.
-            cbcShowHTMLHelpAddin = CType(menuBarPopup.Controls.Add(Microsoft.VisualStudio.CommandBars.MsoControlType.msoControlButton, 1, Nothing, 1, True), _
-              Microsoft.VisualStudio.CommandBars.CommandBarControl)
+            cbcShowHTMLHelpAddin = menuBarPopup.Controls.Add(Microsoft.VisualStudio.CommandBars.MsoControlType.msoControlButton, 1, Nothing, 1, True)
         Catch ex As Exception
             mdlMain.ErrorHandler(ex, True)
             Exit Sub
