@@ -135,7 +135,7 @@ Public Class Control
         End Try
     End Sub
 
-    Private Sub VSEvents_OnBuildProjConfigDone(ByVal Project As String, ByVal ProjectConfig As String, ByVal Platform As String, ByVal SolutionConfig As String, ByVal Success As Boolean) Handles VSBuildEvents.OnBuildProjConfigDone
+    Private Sub VSBuildEvents_OnBuildProjConfigDone(ByVal Project As String, ByVal ProjectConfig As String, ByVal Platform As String, ByVal SolutionConfig As String, ByVal Success As Boolean) Handles VSBuildEvents.OnBuildProjConfigDone
         'This is invoked each time the project is built
         Try
 
@@ -436,7 +436,7 @@ Public Class Control
             Me.EditHTMLFilesWithVisualStudio = True
 
             'Make sure the HTML Help Settings file exists, otherwise we exit since there will be no 
-            'vues to load
+            'values to load
             If Me.HTMLHelpSettingsFileExists = False Then Exit Sub
 
             'Get the settings XML data.
@@ -478,13 +478,13 @@ Public Class Control
             TextReader.WhitespaceHandling = WhitespaceHandling.None
 
             'Read the settings according to the version of the XML document.
-            Dim NodeValue As XmlNodeType
+            Dim SettingNodeType As XmlNodeType
 
             Select Case XMLVersion
                 Case 1
                     While TextReader.Read()
-                        NodeValue = TextReader.NodeType
-                        Select Case NodeValue
+                        SettingNodeType = TextReader.NodeType
+                        Select Case SettingNodeType
                             Case XmlNodeType.Element
                                 'The node type is Element. See which setting this element holds and load it.
                                 NodeName = TextReader.Name
@@ -648,8 +648,7 @@ Public Class Control
 
             'We now must browse the project folder and load any HTML files into the lvwHelpFiles listview.
             'Create directory info object
-            Dim DirectoryPath As String = Me.HTMLHELPFilesLocation
-            Dim DirectoryInfoObj As DirectoryInfo = New DirectoryInfo(DirectoryPath)
+            Dim DirectoryInfoObj As DirectoryInfo = New DirectoryInfo(Me.HTMLHELPFilesLocation)
             Dim FileInfoObj As FileInfo
 
             'Loop through each file in the directory adding those that finish with .htm or .html to the list
@@ -831,14 +830,9 @@ Public Class Control
 
                 'A solution is loaded. The HTML Help Settings file for the solution is
                 'the file "HTML Help Settings.xml" in the folder of the solution
-                Dim SolutionFilePathMinusExtension As String = _
-                    ParentApplicationObject.Solution.FullName
-
-                Dim SolutionHTMLHelpSettingsFilePathDummy As String = _
+                SolutionHTMLHelpSettingsFilePath = _
                     ReturnPathFromFilePath(ParentApplicationObject.Solution.FullName(), True) & _
-                    "HTML Help Settings" & ".xml"
-
-                SolutionHTMLHelpSettingsFilePath = SolutionHTMLHelpSettingsFilePathDummy
+                    "HTML Help Settings.xml"
 
             End If
 
