@@ -82,8 +82,8 @@ ErrorHandler:
         CurrentError &= "When Occurred: " & _
                   Format(Now, "dd MMM yy HH:mm:ss") & ControlChars.NewLine
         CurrentError &= "Operating System: " & OS_Version() & ControlChars.NewLine
-        CurrentError &= "Logged in as: " & System.Environment.UserName.ToString & ControlChars.NewLine
-        CurrentError &= "Logged on to: " & System.Environment.UserDomainName.ToString & ControlChars.NewLine
+        CurrentError &= "Logged in as: " & System.Environment.UserName & ControlChars.NewLine
+        CurrentError &= "Logged on to: " & System.Environment.UserDomainName & ControlChars.NewLine
         CurrentError &= "Source: " & RaisedEx.Source & ControlChars.NewLine
         CurrentError &= "Message: " & RaisedEx.Message & ControlChars.NewLine
         CurrentError &= "Full Error: " & RaisedEx.ToString & ControlChars.NewLine

@@ -10,7 +10,7 @@ Imports System.Reflection
 Imports System.Windows.Forms
 Imports System.IO
 
-#Region " Module Mian "
+#Region " Module Main "
 
 Module mdlMain
 
